@@ -412,10 +412,10 @@ Public Class CallList
                             boolQualified = False        'Initialize Boolean
                             Dim intX As Integer = 0 'Index
                             Do
-                                For intY = intX To intPhoneNumberStart
+                                For intY = intX To intPhoneNumberStart - 1
                                     ' strLine is the same line as strBody at this point. Only
                                     ' delimiters outside quotes are counted, up to the number's
-                                    ' start.
+                                    ' start: neither the number nor its opening qualifier.
                                     If strLine.Chars(intY) = intDelimiterValue AndAlso boolQualified = False Then
                                         intColumn = intColumn + 1  'Don't check for qualifiers since we are not within quotes
                                     ElseIf strLine.Chars(intY) = intQualifierValue Then 'Check for a qualifier
@@ -441,9 +441,9 @@ Public Class CallList
                                     'Then we reached end of line but found an unescaped qualifier
                                     'Check the next line
                                     strLine = strLine & vbCrLf & streamReader.ReadLine
-                                    ' Stops once the scan has passed the number's start, even
+                                    ' Stops once the scan has reached the number's start, even
                                     ' while still inside quotes.
-                                    If intY > intPhoneNumberStart Then Exit Do
+                                    If intY >= intPhoneNumberStart Then Exit Do
                                     intX = intY
                                 Else
                                     ' Otherwise the entire line was searched and we didn't find it.
@@ -962,7 +962,7 @@ Public Class CallList
             intNumFound = intNumFound + intNumRead
             'Sort the array so we can do a binary search later
             Array.Sort(arrdnc, 0, intNumRows)
-        Loop While intNumRead > 1 'Continue until we reach the end of the list
+        Loop While intNumRead > 0 'Continue until we reach the end of the list
         'Until we find a stream reader "CreatePhoneArray returns 0"
 
         '***** Write the call list.

@@ -222,7 +222,7 @@ Public Class frmMain
             ' The loop runs on the UI thread; without this Timer1_Tick would not fire and the
             ' progress bar and labels would not repaint until the scrub ends.
             Application.DoEvents()
-        Loop While ndRecs > 1
+        Loop While ndRecs > 0
 
         ProgressBar1.Value = 100
         Timer1.Enabled = False
