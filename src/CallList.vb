@@ -175,15 +175,18 @@ Public Class CallList
                     Dim aFile As New FileStream(strFilePath, FileMode.Open, FileAccess.Read, FileShare.Read)
 
                     If aFile.CanSeek Then
-                        ' Every byte-order mark listed below, including the UTF-8 one, maps to
-                        ' Encoding.Unicode. Anything else is treated as ASCII.
+                        ' Each byte-order mark below maps to the encoding it marks. Anything
+                        ' else is treated as ASCII.
                         aFile.Read(bytBOM, 0, 4)
                         'Check Unicode
                         'Get BOM and compare characters.
-                        If (bytBOM(0) = 239 And bytBOM(1) = 187 And bytBOM(2) = 191) Or _
-                           (bytBOM(0) = 255 And bytBOM(1) = 254) Or _
-                           (bytBOM(0) = 254 And bytBOM(1) = 255) Or _
-                           (bytBOM(0) = 0 And bytBOM(1) = 0 And bytBOM(2) = 254 And bytBOM(3) = 255) Then
+                        If bytBOM(0) = 239 And bytBOM(1) = 187 And bytBOM(2) = 191 Then
+                            tReturn = System.Text.Encoding.UTF8
+                        ElseIf bytBOM(0) = 254 And bytBOM(1) = 255 Then
+                            tReturn = System.Text.Encoding.BigEndianUnicode
+                        ElseIf bytBOM(0) = 0 And bytBOM(1) = 0 And bytBOM(2) = 254 And bytBOM(3) = 255 Then
+                            tReturn = New System.Text.UTF32Encoding(True, True)
+                        ElseIf bytBOM(0) = 255 And bytBOM(1) = 254 Then
                             'These characters indicate unicode.
                             tReturn = System.Text.Encoding.Unicode
                         Else
@@ -194,6 +197,7 @@ Public Class CallList
                         ' A stream that cannot seek is never probed and is reported as ASCII.
                         tReturn = System.Text.Encoding.ASCII
                     End If
+                    aFile.Close()
                     Return tReturn
                 Else
                     Return Nothing
@@ -260,7 +264,7 @@ Public Class CallList
     '**********************************************************************************************
     Public Function DetermineFormat(ByVal intPhoneNumberStart As Integer, ByVal intPhoneNumberEnd As Integer, ByVal intTotalLength As Integer) As Boolean
         '*** Declare Variables ***
-        Dim streamReader As StreamReader        'For reading in the call list.
+        Dim streamReader As StreamReader = Nothing 'For reading in the call list.
         Dim strLine As String                   'The line we're examining.
         Dim intIndex As Integer                 'Index to keep track of where we are.
         Dim intSearchLength As Integer          'Length of the text examined for a phone number.
@@ -389,7 +393,7 @@ Public Class CallList
                                         strType = "Fixed"
                                         ' No character exists outside the quotes on either side,
                                         ' so the line is handled as fixed width.
-                                        intPositionStart = intPhoneNumberStart + 2
+                                        intPositionStart = intPhoneNumberStart + 1
                                         intPositionEnd = intPhoneNumberEnd - 1
                                     End Try
                                 End Try
@@ -508,6 +512,7 @@ Public Class CallList
                 Return False
             End If
         Catch
+            If streamReader IsNot Nothing Then streamReader.Close()
             'Initialize Variables
             strType = ""
             strDelimiter = ""
@@ -966,11 +971,10 @@ Public Class CallList
         'Until we find a stream reader "CreatePhoneArray returns 0"
 
         '***** Write the call list.
+        'Open up the streams for writing.
+        Dim streamCleanCallWriter As StreamWriter = Nothing
+        Dim streamDNCWriter As StreamWriter = Nothing
         Try
-            'Open up the streams for writing.
-            Dim streamCleanCallWriter As StreamWriter
-            Dim streamDNCWriter As StreamWriter
-
             ' The append argument is Not NewFile, so NewFile = True overwrites both files and
             ' False appends to them.
             streamCleanCallWriter = New StreamWriter(cleanFilePath, Not NewFile)
@@ -1025,6 +1029,16 @@ Public Class CallList
             streamDNCWriter.Close()
         Catch
             MessageBox.Show(Err.Description, "Write File Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Release both files. A writer that still holds text it cannot write closes its file
+            ' and throws the same error again, which has just been shown.
+            Try
+                If streamCleanCallWriter IsNot Nothing Then streamCleanCallWriter.Close()
+            Catch
+            End Try
+            Try
+                If streamDNCWriter IsNot Nothing Then streamDNCWriter.Close()
+            Catch
+            End Try
         End Try
         ' Returns the DNC matches counted in this call only. It is 0 if writing failed before the
         ' loop.

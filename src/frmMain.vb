@@ -247,17 +247,17 @@ Public Class frmMain
         Try
             addListItem("Clean," & ListToScrub.FilePath.Substring(0, InStrRev(ListToScrub.FilePath, ".", -1) - 1) & _
                         Replace(ListToScrub.FilePath, ".", "_CLEAN.", InStrRev(ListToScrub.FilePath, ".", -1)) & "," & _
-                        ListToScrub.Length - numScrubbed & ",approx. " & CType(100 * (ListToScrub.Length - numScrubbed) / ListToScrub.Length, Integer) & "%")
+                        ListToScrub.Length - numScrubbed & ",approx. " & CType(100 * (ListToScrub.Length - numScrubbed) / Math.Max(ListToScrub.Length, 1), Integer) & "%")
 
             addListItem("DNC," & ListToScrub.FilePath.Substring(0, InStrRev(ListToScrub.FilePath, ".", -1) - 1) & _
                         Replace(ListToScrub.FilePath, ".", "_DNC.", InStrRev(ListToScrub.FilePath, ".", -1)) & "," & _
-                        numScrubbed & ",approx. " & CType(100 * numScrubbed / ListToScrub.Length, Integer) & "%")
+                        numScrubbed & ",approx. " & CType(100 * numScrubbed / Math.Max(ListToScrub.Length, 1), Integer) & "%")
         Catch
             addListItem("Clean," & ListToScrub.FilePath & "_CLEAN," & _
-                        ListToScrub.Length - numScrubbed & ",approx. " & CType(100 * (ListToScrub.Length - numScrubbed) / ListToScrub.Length, Integer) & "%")
+                        ListToScrub.Length - numScrubbed & ",approx. " & CType(100 * (ListToScrub.Length - numScrubbed) / Math.Max(ListToScrub.Length, 1), Integer) & "%")
 
             addListItem("DNC," & ListToScrub.FilePath & "_DNC," & _
-                        numScrubbed & ",approx. " & CType(100 * numScrubbed / ListToScrub.Length, Integer) & "%")
+                        numScrubbed & ",approx. " & CType(100 * numScrubbed / Math.Max(ListToScrub.Length, 1), Integer) & "%")
         End Try
 
         ProgressBar1.Enabled = False
@@ -278,7 +278,7 @@ Public Class frmMain
                 ' Length 20000 after one batch gives 40960 + 10240 = 51200, which is 51% of 100000
                 ' records.
                 Dim totalValue As Long = 40960L * DNCList.Status
-                Dim changeValue As Long = CType(totalValue / DNCList.Length, Long)
+                Dim changeValue As Long = CType(totalValue / Math.Max(DNCList.Length, 1), Long)
                 Dim readProgression As Long = intProgression + changeValue
                 dScrubPct = readProgression / ListToScrub.Length
                 lScrubPct = CType(100 * dScrubPct, Long)
@@ -295,10 +295,10 @@ Public Class frmMain
                     StatusBarPanel1.Text = "Saving Scrubbed Files..."
                 End If
             Else
-                ' Lists of one batch or less: progress is DNCList.Status / DNCList.Length. If
-                ' Length is 0 the conversion to Long throws, and the Catch shows the message on
-                ' each tick.
-                dScrubPct = DNCList.Status / DNCList.Length
+                ' Lists of one batch or less: progress is DNCList.Status / DNCList.Length. An
+                ' empty do-not-call list is divided as if it held one number, so the conversion
+                ' to Long does not overflow on every tick.
+                dScrubPct = DNCList.Status / Math.Max(DNCList.Length, 1)
                 lScrubPct = CType(100 * dScrubPct, Long)
 
                 If lScrubPct <= 100 Then

@@ -124,6 +124,17 @@ Public Class CallListTests
     End Sub
 
     <Fact>
+    Public Sub EncodingFollowsTheByteOrderMark()
+        Dim list As New CallList
+        list.FilePath = Path.Combine(folder, "list.csv")
+
+        File.WriteAllText(list.FilePath, "5551234567", New System.Text.UTF8Encoding(True))
+        Assert.Equal(System.Text.Encoding.UTF8, list.Encoding)
+        File.WriteAllText(list.FilePath, "5551234567", System.Text.Encoding.BigEndianUnicode)
+        Assert.Equal(System.Text.Encoding.BigEndianUnicode, list.Encoding)
+    End Sub
+
+    <Fact>
     Public Sub TrialScrubSavesTheFirst100RecordsAndCountsEveryMatch()
         ' 150 records; the do-not-call list holds records 1, 120 and, in a last block of its own, 2.
         Dim records As New List(Of String) From {"Name,Phone,City"}
