@@ -9,8 +9,8 @@ Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Batch size for the scrub loop. The arrays in btnScrub_Click (upper bound 40959) and the
-    ''' 40960L in Timer1_Tick repeat this number, so all three must change together.
+    ''' Batch size for the scrub loop: the arrays in btnScrub_Click hold this many records, and
+    ''' Timer1_Tick counts progress in whole batches of it.
     ''' </summary>
     Private Const PhoneNumberCache As Integer = 40960
 
@@ -177,8 +177,8 @@ Public Class frmMain
         btnScrub.Enabled = False
         ProgressBar1.Value = 0
 
-        Dim arrTruncatedPhoneNumbers(40959) As Long
-        Dim arrAmbiguousPhoneNumbers(40959) As String
+        Dim arrNumbers(PhoneNumberCache - 1) As Long
+        Dim arrLines(PhoneNumberCache - 1) As String
 
         Dim dRecs As Integer
         Dim ndRecs As Integer
@@ -203,14 +203,14 @@ Public Class frmMain
         intProgression = 0
 
         ' Grab a bunch of numbers from ListToScrub
-        dRecs = ListToScrub.CreatePhoneArray(0, UBound(arrTruncatedPhoneNumbers), arrTruncatedPhoneNumbers, arrAmbiguousPhoneNumbers)
+        dRecs = ListToScrub.CreatePhoneArray(0, UBound(arrNumbers), arrNumbers, arrLines)
         Do
             ' Match numbers
-            numScrubbed += DNCList.Scrub(arrTruncatedPhoneNumbers, arrAmbiguousPhoneNumbers, firstLine, fileClean, fileDNC, ListToScrub.Header)
+            numScrubbed += DNCList.Scrub(arrNumbers, arrLines, firstLine, fileClean, fileDNC, ListToScrub.Header)
 
             ' Get more numbers from ListToScrub
-            ndRecs = ListToScrub.CreatePhoneArray(dRecs, UBound(arrTruncatedPhoneNumbers), _
-                                                    arrTruncatedPhoneNumbers, arrAmbiguousPhoneNumbers)
+            ndRecs = ListToScrub.CreatePhoneArray(dRecs, UBound(arrNumbers), _
+                                                    arrNumbers, arrLines)
             dRecs += ndRecs
 
             Label5.Text = "Scrubbed " & numScrubbed & " numbers so far"
@@ -277,9 +277,7 @@ Public Class frmMain
                 ' DNCList.Status / DNCList.Length of the current batch. Example: Status 5000 of
                 ' Length 20000 after one batch gives 40960 + 10240 = 51200, which is 51% of 100000
                 ' records.
-                Dim totalValue As Long = 40960L * DNCList.Status
-                Dim changeValue As Long = CType(totalValue / Math.Max(DNCList.Length, 1), Long)
-                Dim readProgression As Long = intProgression + changeValue
+                Dim readProgression As Long = intProgression + CType(CLng(PhoneNumberCache) * DNCList.Status / Math.Max(DNCList.Length, 1), Long)
                 dScrubPct = readProgression / ListToScrub.Length
                 lScrubPct = CType(100 * dScrubPct, Long)
                 ' ProgressBar1 keeps its default Maximum of 100 and a larger Value throws, so
@@ -306,8 +304,8 @@ Public Class frmMain
                 End If
 
                 ' Status past Length means comparison is done.
-                If CType(DNCList.Status, Long) <= CType(DNCList.Length, Long) Then
-                    StatusBarPanel1.Text = "  Comparing " & CType(DNCList.Status, Long) & " of " & CType(DNCList.Length, Long)
+                If DNCList.Status <= DNCList.Length Then
+                    StatusBarPanel1.Text = "  Comparing " & DNCList.Status & " of " & DNCList.Length
                 Else
                     StatusBarPanel1.Text = "Saving Scrubbed Files..."
                 End If
