@@ -63,7 +63,7 @@ Partial Class frmMain
     Friend WithEvents ActiveLock1 As ActiveLock.NET.ActiveLockNET
     Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuRegistration As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuHelpFile As System.Windows.Forms.MenuItem
     Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
@@ -115,7 +115,7 @@ Partial Class frmMain
         Me.ColumnHeader3 = New System.Windows.Forms.ColumnHeader
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.ActiveLock1 = New ActiveLock.NET.ActiveLockNET
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
+        Me.mnuHelpFile = New System.Windows.Forms.MenuItem
         CType(Me.StatusBarPanel1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
@@ -323,7 +323,7 @@ Partial Class frmMain
         'MenuItem6
         '
         Me.MenuItem6.Index = 2
-        Me.MenuItem6.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuRegistration, Me.MenuItem1, Me.MenuItem2, Me.mnuAbout})
+        Me.MenuItem6.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuRegistration, Me.MenuItem1, Me.mnuHelpFile, Me.mnuAbout})
         Me.MenuItem6.Text = "&Help"
         '
         'mnuRegistration
@@ -482,10 +482,10 @@ Partial Class frmMain
         Me.ActiveLock1.SoftwareCodeLength = 6
         Me.ActiveLock1.SoftwareName = "ScrubDNC"
         '
-        'MenuItem2
+        'mnuHelpFile
         '
-        Me.MenuItem2.Index = 2
-        Me.MenuItem2.Text = "Scrub DNC Help"
+        Me.mnuHelpFile.Index = 2
+        Me.mnuHelpFile.Text = "Scrub DNC Help"
         '
         'frmMain
         '

@@ -319,9 +319,9 @@ Public Class frmMain
 
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
         Try
-            Dim frmMain As New frmAbout
-            frmMain.ShowDialog(Me)
-            frmMain.Dispose()
+            Dim frmAbout As New frmAbout
+            frmAbout.ShowDialog(Me)
+            frmAbout.Dispose()
         Catch
             MessageBox.Show(Err.Description)
         End Try
@@ -630,14 +630,8 @@ Public Class frmMain
 
 #End Region
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
-        Dim asmInfo As AssemblyInfo = New AssemblyInfo
-        ' This local shadows the CodeBase field and repeats the derivation from frmMain_Load;
-        ' Help.chm is expected in that folder.
-        Dim CodeBase As String
-
-        CodeBase = Replace(Replace(Replace(Replace(asmInfo.CodeBase, "file:///", ""), "/bin", ""), asmInfo.AsmName & ".exe", ""), "/", "\")
-
+    Private Sub mnuHelpFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpFile.Click
+        ' Help.chm is expected in the program folder that frmMain_Load found.
         Help.ShowHelp(Me, CodeBase & "Help.chm")
     End Sub
 End Class
