@@ -269,8 +269,8 @@ Public Class CallList
         Dim intIndex As Integer                 'Index to keep track of where we are.
         Dim intSearchLength As Integer          'Length of the text examined for a phone number.
         Dim strBody As String                   'The body of the document.
-        Dim intDelimiterValue As Char           'Value of the delimiter.
-        Dim intQualifierValue As Char           'Value of the qualifier.
+        Dim charDelimiter As Char               'Value of the delimiter.
+        Dim charQualifier As Char               'Value of the qualifier.
         Dim intColumn As Integer                'Used to count the columns when scanning each line.
         Dim boolQualified As Boolean            'Boolean value used whe searching a line with qualifiers.
         Dim intY As Integer                     'Index of the character examined.
@@ -406,11 +406,11 @@ Public Class CallList
 
                             intColumn = 0
                             boolQualified = False
-                            intDelimiterValue = CChar(strDelimiter)  'Get value of our delimeter.
-                            intQualifierValue = CChar(strQualifier)  'Get the value of our Qualifier.
+                            charDelimiter = CChar(strDelimiter)  'Get value of our delimeter.
+                            charQualifier = CChar(strQualifier)  'Get the value of our Qualifier.
                             ' CChar of an empty string yields the null character. A double quote
                             ' is then still treated as a qualifier when counting columns.
-                            If intQualifierValue = Nothing Then intQualifierValue = """"c 'If the value is null it is probably a PBX file
+                            If charQualifier = Nothing Then charQualifier = """"c 'If the value is null it is probably a PBX file
                             'these have no qualifiers, but end data with a comma.
                             intColumn = 0        'Initialize counter
                             boolQualified = False        'Initialize Boolean
@@ -420,14 +420,14 @@ Public Class CallList
                                     ' strLine is the same line as strBody at this point. Only
                                     ' delimiters outside quotes are counted, up to the number's
                                     ' start: neither the number nor its opening qualifier.
-                                    If strLine.Chars(intY) = intDelimiterValue AndAlso boolQualified = False Then
+                                    If strLine.Chars(intY) = charDelimiter AndAlso boolQualified = False Then
                                         intColumn = intColumn + 1  'Don't check for qualifiers since we are not within quotes
-                                    ElseIf strLine.Chars(intY) = intQualifierValue Then 'Check for a qualifier
+                                    ElseIf strLine.Chars(intY) = charQualifier Then 'Check for a qualifier
                                         If boolQualified Then 'If value of boolquali=true then we are in quotes
 
                                             'Check to see if the next character also is a qualifier.  If so, it is part
                                             'of this one.
-                                            If intY + 1 < strLine.Length AndAlso strLine.Chars(intY + 1) = intQualifierValue Then
+                                            If intY + 1 < strLine.Length AndAlso strLine.Chars(intY + 1) = charQualifier Then
                                                 'The character is actually an escape and is not a qualifer
                                                 intY = intY + 1
                                             Else
@@ -717,15 +717,15 @@ Public Class CallList
         'See if we have a delimited file
         If strType = "Delimited" Then
             'Get our delimeter, and qualifier and store these values
-            Dim intDelimeter As Char
-            Dim intQualifier As Char
+            Dim charDelimiter As Char
+            Dim charQualifier As Char
             Dim boolQuotes As Boolean
             boolMessage = False
             boolQuotes = False
 
-            intDelimeter = CChar(strDelimiter)
-            intQualifier = CChar(strQualifier)
-            If intQualifier = Nothing Then intQualifier = """"c 'If the value is null it is probably a PBX file
+            charDelimiter = CChar(strDelimiter)
+            charQualifier = CChar(strQualifier)
+            If charQualifier = Nothing Then charQualifier = """"c 'If the value is null it is probably a PBX file
             'these have no qualifiers, but end data with a comma.
 
             'Now read in our array.
@@ -747,14 +747,14 @@ Public Class CallList
                             ' Copies only the characters of the target column, leaving out
                             ' delimiters and qualifiers, so strTemp holds the bare field.
                             For intY = intX To strLine.Length - 1
-                                If strLine.Chars(intY) = intDelimeter AndAlso boolQuotes = False Then
+                                If strLine.Chars(intY) = charDelimiter AndAlso boolQuotes = False Then
                                     intColumn = intColumn + 1
-                                ElseIf strLine.Chars(intY) = intQualifier Then
+                                ElseIf strLine.Chars(intY) = charQualifier Then
                                     If boolQuotes Then
 
                                         'Check to see if the next character also is a qualifier.  If so, it is part
                                         'of this one.
-                                        If intY + 1 < strLine.Length AndAlso strLine.Chars(intY + 1) = intQualifier Then
+                                        If intY + 1 < strLine.Length AndAlso strLine.Chars(intY + 1) = charQualifier Then
                                             'The character is actually an escape and is not a qualifer
                                             intY = intY + 1
                                         Else
@@ -1105,7 +1105,7 @@ Public Class CallList
                     ElseIf i = 5 AndAlso charTemp <> " "c Then
                         boolFail = True
                         Exit For
-                    ElseIf i = 7 AndAlso charTemp <> "."c AndAlso Not strPhoneNumber.Substring(7, 1) = "-" Then
+                    ElseIf i = 7 AndAlso charTemp <> "."c AndAlso charTemp <> "-"c Then
                         boolFail = True
                         Exit For
                     ElseIf i = 8 AndAlso charTemp <> "-"c Then
